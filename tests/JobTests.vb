@@ -65,6 +65,8 @@ Public Class JobTests
         Assert.Equal(11, items.orit_pk)
         Assert.Equal(502, items.orit_prod_pk)
         Assert.Equal(1.5, items.orit_Quantity)
+        items.FillByOrderPK(2)
+        Assert.Equal(503, Assert.Single(items.CurrentDataTable.Rows)("orit_prod_pk"))
     End Sub
 
     <Fact>
