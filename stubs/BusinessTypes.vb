@@ -6,17 +6,15 @@ Imports MicroFour.StrataFrame.Security
 Namespace MicroFour.StrataFrame.Business
 
     Public Interface IBusinessParentRelationship
-        Property ForeignKeyField() As String()
         Property ParentBusinessObjectType() As String
-        Property ParentPrimaryKeyField() As String()
     End Interface
 
     Public Class BusinessParentRelationship
         Implements IBusinessParentRelationship
 
-        Public Property ForeignKeyField() As String() Implements IBusinessParentRelationship.ForeignKeyField
+        Public Property ForeignKeyField() As String()
         Public Property ParentBusinessObjectType() As String Implements IBusinessParentRelationship.ParentBusinessObjectType
-        Public Property ParentPrimaryKeyField() As String() Implements IBusinessParentRelationship.ParentPrimaryKeyField
+        Public Property ParentPrimaryKeyField() As String()
     End Class
 
     Public Class RequiredFieldsCollection
