@@ -112,22 +112,22 @@ Public Class OrdersBO
         Return columns
     End Function
 
-    Protected Sub AddBrokenRule(ByVal Field As OrdersBOFieldNames, ByVal ErrorMessage As String)
+    Protected Overloads Sub AddBrokenRule(ByVal Field As OrdersBOFieldNames, ByVal ErrorMessage As String)
 
-        MyBase.AddBrokenRule(CType(Field, System.Enum), ErrorMessage)
+        MyBase.AddBrokenRule(Field, ErrorMessage)
     End Sub
 
-    Protected Sub AddBrokenRule(ByVal FieldName As String, ByVal ErrorMessage As String)
+    Protected Overloads Sub AddBrokenRule(ByVal FieldName As String, ByVal ErrorMessage As String)
 
         MyBase.AddBrokenRule(FieldName, ErrorMessage)
     End Sub
 
-    Protected Sub AddBrokenRuleByKey(ByVal Field As OrdersBOFieldNames, ByVal ErrorMessageKey As String)
+    Protected Overloads Sub AddBrokenRuleByKey(ByVal Field As OrdersBOFieldNames, ByVal ErrorMessageKey As String)
 
-        MyBase.AddBrokenRuleByKey(CType(Field, System.Enum), ErrorMessageKey)
+        MyBase.AddBrokenRuleByKey(Field, ErrorMessageKey)
     End Sub
 
-    Protected Sub AddBrokenRuleByKey(ByVal FieldName As String, ByVal ErrorMessageKey As String)
+    Protected Overloads Sub AddBrokenRuleByKey(ByVal FieldName As String, ByVal ErrorMessageKey As String)
 
         MyBase.AddBrokenRuleByKey(FieldName, ErrorMessageKey)
     End Sub
