@@ -42,13 +42,13 @@ Public Class OrderItemsBO
     '  It can be modified using the Component Designer
     '  Do not modify it using the code editor.
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
-        Dim param1 As New MicroFour.StrataFrame.Business.BusinessParentRelationship
-        With param1
+        Dim relationship As New MicroFour.StrataFrame.Business.BusinessParentRelationship
+        With relationship
             .ForeignKeyField = New String() {"orit_or_pk"}
             .ParentBusinessObjectType = "BusinessObjectLibrary1.OrdersBO"
             .ParentPrimaryKeyField = New String() {"or_pk"}
         End With
-        Me.ParentRelationship = param1
+        Me.ParentRelationship = relationship
     End Sub
 #End Region
 
@@ -330,8 +330,7 @@ Public Class OrderItemsBO
     ''' casts them.
     ''' </summary>
     Protected Overrides Function CreateNewFieldSecurityEventArgs(ByVal Field As System.Enum, ByVal CustomField As String, ByVal PermissionKey As String, ByVal Perm As MicroFour.StrataFrame.Security.PermissionInfo) As CheckFieldSecurityEventArgsBase
-        Dim e As New CheckFieldSecurityEventArgs(Of OrderItemsBOFieldNames)(Field, CustomField, PermissionKey, Perm)
-        Return e
+        Return New CheckFieldSecurityEventArgs(Of OrderItemsBOFieldNames)(Field, CustomField, PermissionKey, Perm)
     End Function
 
     Public Event CheckFieldSecurity(ByVal sender As Object, ByVal e As CheckFieldSecurityEventArgs(Of OrderItemsBOFieldNames))

@@ -27,7 +27,7 @@ Public Class OrdersBO
     <System.Diagnostics.DebuggerNonUserCode()> _
     Private Sub InitializeComponent()
         ' 
-        ' Self relation OrdersBO
+        ' Parent relation to CustomersBO
         ' 
         Me.ParentRelationship = New MicroFour.StrataFrame.Business.BusinessParentRelationship With {.ForeignKeyField = New String() {"or_cust_pk"}, _
          .ParentBusinessObjectType = "BusinessObjectLibrary1.CustomersBO", .ParentPrimaryKeyField = New String() {"cust_pk"}}
