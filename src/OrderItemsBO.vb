@@ -569,12 +569,12 @@ Public Class OrderItemsBO
         ' The values are kept per field as given and must stay in step with the other tables when
         ' fields change.
         _FieldNativeDbTypes = New Dictionary(Of String, Integer)(6)
-        _FieldNativeDbTypes.Add("orit_pk", 8)
-        _FieldNativeDbTypes.Add("orit_or_pk", 8)
-        _FieldNativeDbTypes.Add("orit_prod_pk", 8)
-        _FieldNativeDbTypes.Add("orit_Quantity", 6)
-        _FieldNativeDbTypes.Add("orit_Created", 4)
-        _FieldNativeDbTypes.Add("orit_Version", 8)
+        _FieldNativeDbTypes.Add("orit_pk", SqlDbType.Int)
+        _FieldNativeDbTypes.Add("orit_or_pk", SqlDbType.Int)
+        _FieldNativeDbTypes.Add("orit_prod_pk", SqlDbType.Int)
+        _FieldNativeDbTypes.Add("orit_Quantity", SqlDbType.Float)
+        _FieldNativeDbTypes.Add("orit_Created", SqlDbType.DateTime)
+        _FieldNativeDbTypes.Add("orit_Version", SqlDbType.Int)
         ' Left empty, so no field has an entry here.
         _FieldPermissionKeys = New Dictionary(Of String, String)(6)
     End Sub

@@ -181,7 +181,7 @@ Public Class OrdersBO
         End Get
     End Property
 
-    Private Shared _FieldNativeDbTypes As New System.Collections.Generic.Dictionary(Of String, Integer)(5) From {{"or_pk", 8}, {"or_cust_pk", 8}, {"or_ponumber", 12}, {"or_Created", 4}, {"or_Version", 8}}
+    Private Shared _FieldNativeDbTypes As New System.Collections.Generic.Dictionary(Of String, Integer)(5) From {{"or_pk", System.Data.SqlDbType.Int}, {"or_cust_pk", System.Data.SqlDbType.Int}, {"or_ponumber", System.Data.SqlDbType.NVarChar}, {"or_Created", System.Data.SqlDbType.DateTime}, {"or_Version", System.Data.SqlDbType.Int}}
 
     Public Overrides ReadOnly Property FieldPermissionKeys() As System.Collections.Generic.Dictionary(Of String, String)
         Get
