@@ -34,7 +34,7 @@ Public Class SampleDatabase
     End Sub
 End Class
 
-Public Class JobTests
+Public Class BusinessObjectTests
     Implements IClassFixture(Of SampleDatabase)
 
     Private Shared Function FilledItems() As OrderItemsBO
